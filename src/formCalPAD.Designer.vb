@@ -279,6 +279,9 @@ Partial Class formCalPAD
         Me.DataColumn3.Caption = "NO"
         Me.DataColumn3.ColumnName = "NO"
         Me.DataColumn3.DataType = GetType(Short)
+        ' The variable table is complete before DataGridView1 binds to it (Mono binds at once).
+        CType(Me.DataSet1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DataTable1, System.ComponentModel.ISupportInitialize).EndInit()
         '
         'SplitContainer1
         '
@@ -534,8 +537,6 @@ Partial Class formCalPAD
         Me.Text = "sCalPAD"
         Me.ToolStrip1.ResumeLayout(False)
         Me.ToolStrip1.PerformLayout()
-        CType(Me.DataSet1, System.ComponentModel.ISupportInitialize).EndInit()
-        CType(Me.DataTable1, System.ComponentModel.ISupportInitialize).EndInit()
         Me.SplitContainer1.Panel1.ResumeLayout(False)
         Me.SplitContainer1.Panel2.ResumeLayout(False)
         CType(Me.SplitContainer1, System.ComponentModel.ISupportInitialize).EndInit()
