@@ -263,6 +263,7 @@ Friend Class formCalPAD
         If e.KeyChar = Chr(13) And Not My.Computer.Keyboard.CtrlKeyDown Then ' Enter
             spos = txtB.SelectionStart
             If spos <= 0 Then
+                lineBreak(txtB, e)
                 Exit Sub
             End If
             ' lineTop becomes the 0-based index of the line's first character. InStrRev gives the
@@ -275,6 +276,7 @@ Friend Class formCalPAD
             End If
 
             If spos = lineTop Then
+                lineBreak(txtB, e)
                 Exit Sub
             End If
 
@@ -305,6 +307,7 @@ Friend Class formCalPAD
             fn = Mid(txtB.Text, lineTop + 1, start - lineTop)
 
             If Trim(fn) = "" Then
+                lineBreak(txtB, e)
                 Exit Sub
             End If
 
@@ -352,10 +355,10 @@ Friend Class formCalPAD
                 ' moves it over the CR that follows.
                 txtB.SelectionStart = txtB.SelectionStart + 1
 
-                ' At the end of the text the key stays unhandled, so the TextBox appends a new
-                ' line. Otherwise the caret moves past LF onto the existing next line, and Handled
-                ' stops an extra line break.
+                ' At the end of the text a new line is appended. Otherwise the caret moves past LF
+                ' onto the existing next line, and Handled stops an extra line break.
                 If txtB.SelectionStart >= Len(txtB.Text) Then
+                    lineBreak(txtB, e)
                 Else
                     '改行を飛ばす
                     txtB.SelectionStart = txtB.SelectionStart + 1
@@ -382,8 +385,19 @@ Friend Class formCalPAD
                 End If
                 ilp = ilp - 1
             Loop
+        ElseIf e.KeyChar = Chr(13) Then ' Ctrl+Enter
+            lineBreak(txtB, e)
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' An Enter that evaluates nothing breaks the line with vbCrLf itself, as the TextBox does on
+    ''' Windows; Mono's TextBox would break it with LF alone, which the line logic above misses.
+    ''' </summary>
+    Private Sub lineBreak(ByVal txtB As TextBox, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        txtB.SelectedText = vbCrLf
+        e.Handled = True
     End Sub
 
     Private Sub fileLoadSub(ByVal file_path As String, Optional ByVal tabNumber As Integer = 0, Optional ByVal errDisp As Boolean = True)
