@@ -660,7 +660,8 @@ Friend Class formCalPAD
     End Sub
 
     Private Sub txtCalPad_0_MouseWheel(sender As Object, e As MouseEventArgs) Handles txtCalPad_0.MouseWheel, txtCalPad_1.MouseWheel, txtCalPad_2.MouseWheel, txtCalPad_3.MouseWheel, txtCalPad_4.MouseWheel
-        Dim ee As System.Windows.Forms.HandledMouseEventArgs = e
+        ' Mono raises MouseWheel with a plain MouseEventArgs, Windows with HandledMouseEventArgs.
+        Dim ee As System.Windows.Forms.HandledMouseEventArgs = TryCast(e, HandledMouseEventArgs)
         Dim txtB As TextBox = Me.Controls.Find("txtCalPad_" & CStr(TabNum), True)(0)
         ' Ctrl+wheel changes the current pad's font by 1 point, kept between 6 and 30. Sizes are
         ' saved per pad at closing.
@@ -668,13 +669,13 @@ Friend Class formCalPAD
             txtB.Font = New Font(txtB.Font.FontFamily.Name, txtB.Font.Size + 1)
         ElseIf My.Computer.Keyboard.CtrlKeyDown And e.Delta < 0 And txtB.Font.Size > 6 Then
             txtB.Font = New Font(txtB.Font.FontFamily.Name, txtB.Font.Size - 1)
-        Else
+        ElseIf ee IsNot Nothing Then
             ee.Handled = False
         End If
     End Sub
 
     Private Sub DataGridView1_MouseWheel(sender As Object, e As MouseEventArgs) Handles DataGridView1.MouseWheel
-        Dim ee As System.Windows.Forms.HandledMouseEventArgs = e
+        Dim ee As System.Windows.Forms.HandledMouseEventArgs = TryCast(e, HandledMouseEventArgs)
         Dim i As Int32
         If My.Computer.Keyboard.CtrlKeyDown And e.Delta > 0 And DataGridView1.Font.Size < 30 Then
             DataGridView1.Font = New Font(DataGridView1.DefaultCellStyle.Font.FontFamily.Name, DataGridView1.Font.Size + 1, System.Drawing.FontStyle.Regular)
@@ -687,7 +688,7 @@ Friend Class formCalPAD
             For i = 0 To DataGridView1.Rows.Count - 1
                 DataGridView1.Rows(i).Height = DataGridView1.Font.Height + 3
             Next
-        Else
+        ElseIf ee IsNot Nothing Then
             ee.Handled = False
         End If
     End Sub

@@ -179,7 +179,8 @@ Public Class formGraph
 
     Private Sub TxtGraph_MouseWheel(sender As Object, e As MouseEventArgs) Handles TxtGraph.MouseWheel
 
-        Dim Ev As HandledMouseEventArgs = DirectCast(e, HandledMouseEventArgs)
+        ' Mono raises MouseWheel with a plain MouseEventArgs, Windows with HandledMouseEventArgs.
+        Dim Ev As HandledMouseEventArgs = TryCast(e, HandledMouseEventArgs)
         Dim txt As TextBox = DirectCast(sender, TextBox)
         ' Font size stays between 6 and 30, one point per wheel event; the new Font keeps only the
         ' family name, so style is lost.
@@ -187,7 +188,7 @@ Public Class formGraph
             txt.Font = New Font(txt.Font.FontFamily.Name, txt.Font.Size + 1)
         ElseIf My.Computer.Keyboard.CtrlKeyDown And e.Delta < 0 And txt.Font.Size > 6 Then
             txt.Font = New Font(txt.Font.FontFamily.Name, txt.Font.Size - 1)
-        Else
+        ElseIf Ev IsNot Nothing Then
             Ev.Handled = False
         End If
     End Sub
