@@ -221,8 +221,9 @@ Friend Class formCalPAD
                 Exit Sub
             End If
             fn = txtB.SelectedText
-            ' Output is inserted right after the selection, not at the caret.
-            spos = txtB.SelectionStart + txtB.SelectionLength
+            ' Output is inserted right after the selection, not at the caret. Its end is counted
+            ' from the selected text: Mono's SelectionLength counts each CRLF in it as four.
+            spos = txtB.SelectionStart + Len(fn)
             ' Answer and print buffers are cleared so no output from an earlier run is reused.
             strFunc0.g_CalPadAns = ""
             strFunc0.g_printStr = ""
@@ -768,7 +769,7 @@ Friend Class formCalPAD
             Exit Sub
         End If
         fn = txtB.SelectedText
-        spos = txtB.SelectionStart + txtB.SelectionLength
+        spos = txtB.SelectionStart + Len(fn)
         strFunc0.g_CalPadAns = ""
         strFunc0.g_printStr = ""
 
