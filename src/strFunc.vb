@@ -110,7 +110,12 @@ Public Class strFunc
         Dim row = dataTableVar.Rows.Find(name)
         If row Is Nothing Then
             ' NO is the row's place; the grid's rows follow its font, as Ctrl+wheel sets them.
+            ' The grid's new-row line is taken away while the row goes in: Mono's grid would
+            ' show the added row in that line's place.
+            Dim userRows = dataGridVar.AllowUserToAddRows
+            dataGridVar.AllowUserToAddRows = False
             dataTableVar.Rows.Add(name, ToText(v), dataTableVar.Rows.Count + 1)
+            dataGridVar.AllowUserToAddRows = userRows
             For Each r As DataGridViewRow In dataGridVar.Rows
                 r.Height = dataGridVar.Font.Height + 3
             Next
