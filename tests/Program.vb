@@ -13,7 +13,7 @@ Module Program
             SelectMany(Function(t) t.GetMethods(BindingFlags.Public Or BindingFlags.Static).Where(Function(m) m.DeclaringType Is t AndAlso m.GetParameters().Length = 0)).
             OrderBy(Function(m) m.DeclaringType.Name).ThenBy(Function(m) m.MetadataToken)
         For Each test In tests
-            If args.Length > 0 AndAlso Not args.Any(Function(a) test.Name.Contains(a)) Then Continue For
+            If args.Length > 0 AndAlso Not args.Any(Function(a) (test.DeclaringType.Name & "." & test.Name).Contains(a)) Then Continue For
             Try
                 test.Invoke(Nothing, Nothing)
                 passed += 1
