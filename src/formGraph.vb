@@ -39,7 +39,8 @@ Public Class formGraph
             ' without the toolbar or text pane.
             Me.ChartGraph.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(ms)
-            Clipboard.SetDataObject(bmp)
+            ' SetImage rather than SetDataObject(bmp): Mono's clipboard stores nothing for a bare Bitmap.
+            Clipboard.SetImage(bmp)
         End Using
     End Sub
 
