@@ -31,8 +31,13 @@ Module Helpers
         Return f
     End Function
 
+    ''' <summary>A field of owner's class or of a class it derives from.</summary>
     Function Field(Of T)(ByVal owner As Object, ByVal name As String) As T
-        Return CType(owner.GetType().GetField(name, ANY_MEMBER).GetValue(owner), T)
+        Dim type = owner.GetType()
+        Do While type.GetField(name, ANY_MEMBER) Is Nothing
+            type = type.BaseType
+        Loop
+        Return CType(type.GetField(name, ANY_MEMBER).GetValue(owner), T)
     End Function
 
     Function Engine(ByVal f As formCalPAD) As strFunc
@@ -69,6 +74,23 @@ Module Helpers
     ''' <summary>One turn of the mouse wheel over ctrl, up or down.</summary>
     Sub Wheel(ByVal ctrl As Control, ByVal up As Boolean)
         Raise(ctrl, "MouseWheel", New HandledMouseEventArgs(MouseButtons.None, 0, 0, 0, If(up, 120, -120)))
+    End Sub
+
+    ''' <summary>Presses keys (xdotool's names, such as "ctrl+a") on the X display with target
+    ''' focused, as a user does.</summary>
+    Sub PressKeys(ByVal target As Control, ByVal keys As String)
+        target.FindForm().Activate()
+        target.Focus()
+        Pump()
+        Process.Start("xdotool", "key " & keys).WaitForExit()
+        Pump()
+    End Sub
+
+    Private Sub Pump()
+        For i = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Next
     End Sub
 
     ''' <summary>Holds Ctrl down on the X display (xdotool) while action runs, as a user does.</summary>
