@@ -103,7 +103,6 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             g.ResetClip()
 
             Dim right As New StringFormat With {.Alignment = StringAlignment.Far}
-            Dim vertical As New StringFormat With {.FormatFlags = StringFormatFlags.DirectionVertical}
             g.DrawString(ax.drawnMinimum.ToString("G10"), Font, Brushes.Black, box.Left, box.Bottom + 2)
             g.DrawString(ax.drawnMaximum.ToString("G10"), Font, Brushes.Black, box.Right, box.Bottom + 2, right)
             g.DrawString(ay.drawnMinimum.ToString("G10"), Font, Brushes.Black, box.Left - 2, box.Bottom - lineH, right)
@@ -111,8 +110,17 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             g.DrawString(ay2.drawnMinimum.ToString("G10"), Font, Brushes.Black, box.Right + 2, box.Bottom - lineH)
             g.DrawString(ay2.drawnMaximum.ToString("G10"), Font, Brushes.Black, box.Right + 2, box.Top)
             g.DrawString(ax.Title, If(ax.TitleFont, Font), Brushes.Black, box.Left + box.Width / 2, box.Bottom + lineH + 2, New StringFormat With {.Alignment = StringAlignment.Center})
-            g.DrawString(ay.Title, If(ay.TitleFont, Font), Brushes.Black, 2, box.Top + box.Height / 3, vertical)
-            g.DrawString(ay2.Title, If(ay2.TitleFont, Font), Brushes.Black, Width - 2 * lineH, box.Top + box.Height / 3, vertical)
+            DrawUpwards(g, ay.Title, If(ay.TitleFont, Font), 2, box.Top + box.Height / 2)
+            DrawUpwards(g, ay2.Title, If(ay2.TitleFont, Font), Width - 2 * lineH, box.Top + box.Height / 2)
+        End Sub
+
+        ''' <summary>A Y axis title, read from the bottom up, centred on y.</summary>
+        Private Shared Sub DrawUpwards(ByVal g As Graphics, ByVal text As String, ByVal f As Font, ByVal x As Single, ByVal y As Single)
+            Dim state = g.Save()
+            g.TranslateTransform(x, y)
+            g.RotateTransform(-90)
+            g.DrawString(text, f, Brushes.Black, 0, 0, New StringFormat With {.Alignment = StringAlignment.Center})
+            g.Restore(state)
         End Sub
 
         ''' <summary>Lines at each multiple of the grid's Interval within the axis's drawn range.</summary>
