@@ -148,29 +148,22 @@ Public Class strFunc
     End Function
 
     Private Function readSum() As Object
-        Dim v = readProduct()
-        Do
-            If accept("+"c) Then
-                v = arith("+"c, v, readProduct())
-            ElseIf accept("-"c) Then
-                v = arith("-"c, v, readProduct())
-            Else
-                Return v
-            End If
-        Loop
+        Return readOperations("+-", AddressOf readProduct)
     End Function
 
     Private Function readProduct() As Object
-        Dim v = readUnary()
-        Do
-            If accept("*"c) Then
-                v = arith("*"c, v, readUnary())
-            ElseIf accept("/"c) Then
-                v = arith("/"c, v, readUnary())
-            Else
-                Return v
-            End If
+        Return readOperations("*/", AddressOf readUnary)
+    End Function
+
+    ''' <summary>Operands joined by any of ops, from the left.</summary>
+    Private Function readOperations(ByVal ops As String, ByVal readOperand As Func(Of Object)) As Object
+        Dim v = readOperand()
+        Do While ops.Contains(peek())
+            Dim op = src(pos)
+            pos += 1
+            v = arith(op, v, readOperand())
         Loop
+        Return v
     End Function
 
     ''' <summary>Unary minus, then ^ (right-associative, binding tighter than the minus).</summary>

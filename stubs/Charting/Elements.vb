@@ -47,7 +47,9 @@ Namespace System.Windows.Forms.DataVisualization.Charting
     Public MustInherit Class ChartElement
         Friend chart As Chart
 
-        Protected Sub Changed()
+        ''' <summary>Sets a property's field and repaints the chart.</summary>
+        Protected Sub Change(ByRef field As Double, ByVal value As Double)
+            field = value
             If chart IsNot Nothing Then chart.Invalidate()
         End Sub
     End Class
@@ -92,8 +94,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 Return mInterval
             End Get
             Set(ByVal value As Double)
-                mInterval = value
-                Changed()
+                Change(mInterval, value)
             End Set
         End Property
         Public Property IntervalOffset As Double
@@ -133,8 +134,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 Return If(Double.IsNaN(mMinimum), drawnMinimum, mMinimum)
             End Get
             Set(ByVal value As Double)
-                mMinimum = value
-                Changed()
+                Change(mMinimum, value)
             End Set
         End Property
 
@@ -143,8 +143,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 Return If(Double.IsNaN(mMaximum), drawnMaximum, mMaximum)
             End Get
             Set(ByVal value As Double)
-                mMaximum = value
-                Changed()
+                Change(mMaximum, value)
             End Set
         End Property
 
@@ -153,8 +152,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
                 Return mInterval
             End Get
             Set(ByVal value As Double)
-                mInterval = value
-                Changed()
+                Change(mInterval, value)
             End Set
         End Property
 
