@@ -103,7 +103,8 @@ Public Class strFunc
         Dim m = assignRe.Match(stmt)
         If Not m.Success Then Return evaluate(stmt)
         Dim name = m.Groups(1).Value
-        If name.ToLower() = "j" OrElse name.ToLower() = "pi" OrElse complexFuncs.ContainsKey(name.ToLower()) OrElse {"print", "graph"}.Contains(name.ToLower()) Then
+        Dim key = name.ToLower()
+        If key = "j" OrElse key = "pi" OrElse complexFuncs.ContainsKey(key) OrElse key = "print" OrElse key = "graph" Then
             Throw New ArgumentException(name & " cannot be assigned")
         End If
         Dim v = evaluate(m.Groups(2).Value)
@@ -219,7 +220,7 @@ Public Class strFunc
         If row Is Nothing Then Throw New MissingMemberException(name & " is not defined")
         Dim text = row("Value").ToString()
         Dim re, im As Double
-        If ifCurr(text) Then Return New Complex(Double.Parse(text, NumberStyles.Float, inv), 0)
+        If Double.TryParse(text, NumberStyles.Float, inv, re) Then Return New Complex(re, 0)
         If ifComp(text, re, im) Then Return New Complex(re, im)
         Return text
     End Function
@@ -234,9 +235,8 @@ Public Class strFunc
             Throw New ArgumentException("wrong call of " & name)
         End If
         Dim z = DirectCast(args(0), Complex)
-        If z.Imaginary = 0 AndAlso Not Double.IsNaN(realFuncs(name)(z.Real)) Then
-            Return finite(New Complex(realFuncs(name)(z.Real), 0))
-        End If
+        Dim real = If(z.Imaginary = 0, realFuncs(name)(z.Real), Double.NaN)
+        If Not Double.IsNaN(real) Then Return finite(New Complex(real, 0))
         Return finite(complexFuncs(name)(z))
     End Function
 
