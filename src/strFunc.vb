@@ -110,15 +110,15 @@ Public Class strFunc
         Dim v = evaluate(m.Groups(2).Value)
         Dim row = dataTableVar.Rows.Find(name)
         If row Is Nothing Then
-            ' NO is the row's place; the grid's rows follow its font, as Ctrl+wheel sets them.
-            ' The grid's new-row line is taken away while the row goes in: Mono's grid would
-            ' show the added row in that line's place.
+            ' NO is the row's place. The grid's new-row line is taken away while the row goes in:
+            ' Mono's grid would show the added row in that line's place. Rows are sized from the
+            ' font the cells draw with, 5 px over its height: Mono draws no text in a lower row.
             Dim userRows = dataGridVar.AllowUserToAddRows
             dataGridVar.AllowUserToAddRows = False
             dataTableVar.Rows.Add(name, ToText(v), dataTableVar.Rows.Count + 1)
             dataGridVar.AllowUserToAddRows = userRows
             For Each r As DataGridViewRow In dataGridVar.Rows
-                r.Height = dataGridVar.Font.Height + 3
+                r.Height = dataGridVar.DefaultCellStyle.Font.Height + 5
             Next
         Else
             row("Value") = ToText(v)

@@ -69,6 +69,7 @@ Module PadTests
         EnterLine(f.txtCalPad_0, "a = 3")
         Dim row = f.DataGridView1.Rows(0)
         Eq("1|a|3", String.Join("|", row.Cells(0).Value, row.Cells(1).Value, row.Cells(2).Value), "NO, Variable, Value")
+        Check(row.Height >= f.DataGridView1.DefaultCellStyle.Font.Height + 5, "row high enough for Mono to draw its text")
         Check(f.SplitContainer1.Panel2Collapsed AndAlso Not f.Tool_Disp.Checked, "hidden at start")
         f.Tool_Disp.PerformClick()
         Check(Not f.SplitContainer1.Panel2Collapsed AndAlso f.Tool_Disp.Checked, "Show shows the grid")
