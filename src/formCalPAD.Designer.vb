@@ -510,7 +510,7 @@ Partial Class formCalPAD
         '
         'OpenFileDialog1
         '
-        Me.OpenFileDialog1.DefaultExt = """(*.txt)|*.txt|(*.*)|*.*"""
+        Me.OpenFileDialog1.DefaultExt = "txt"
         Me.OpenFileDialog1.FileName = "OpenFileDialog1"
         '
         'HelpProvider1

@@ -105,7 +105,7 @@ Friend Class formCalPAD
                     txtB = Me.Controls.Find("txtCalPad_" & CStr(i), True)(0)
                     ' Produces a line such as "FontSize = 11.25 , 12 , 11.25 , 11.25 , 11.25 , ".
                     ' The loader reads fields 1 to 5 and ignores the trailing empty field.
-                    txtBChr = txtBChr & txtB.Font.SizeInPoints & " , "
+                    txtBChr = txtBChr & txtB.Font.SizeInPoints.ToString(Globalization.CultureInfo.InvariantCulture) & " , "
                 Next
                 PrintLine(fnum, "FontSize = " & txtBChr)
                 PrintLine(fnum, "CurrentTAB = " & CShort(TabNum))
@@ -207,8 +207,9 @@ Friend Class formCalPAD
                     str1 = Replace(str1, vbCr & vbLf, ",")
 
                     ' Clipboard CSV rows are joined with commas, and trailing commas and NUL
-                    ' characters are trimmed. For example, "1,2\r\n3,4\r\n" becomes "1,2,3,4".
-                    Do While (Mid(str1, Len(str1), 1) = ",") Or ((Asc(Mid(str1, Len(str1), 1)) = 0))
+                    ' characters are trimmed. For example, "1,2\r\n3,4\r\n" becomes "1,2,3,4", and
+                    ' ",\r\n" (empty cells only) becomes "".
+                    Do While Len(str1) > 0 AndAlso ((Mid(str1, Len(str1), 1) = ",") Or ((Asc(Mid(str1, Len(str1), 1)) = 0)))
                         str1 = Mid(str1, 1, Len(str1) - 1)
                     Loop
                     txtB.SelectedText = str1
@@ -234,7 +235,7 @@ Friend Class formCalPAD
                 txtB.SelectionStart = spos
                 txtB.SelectionLength = 0
                 ' A selection that already ends with a line break gets no second one.
-                If txtB.Text.Substring(spos - 2, 2) = vbCrLf Then
+                If Strings.Right(Strings.Left(txtB.Text, spos), 2) = vbCrLf Then
                     txtB.SelectedText = strFunc0.g_printStr
                 Else
                     txtB.SelectedText = vbCrLf & strFunc0.g_printStr
@@ -404,7 +405,7 @@ Friend Class formCalPAD
     Private Sub fileLoadSub(ByVal file_path As String, Optional ByVal tabNumber As Integer = 0, Optional ByVal errDisp As Boolean = True)
         Dim fnum As Int16
         Dim wkBuff As String = ""
-        Dim fileAllBuff As String = ""
+        Dim fileAllBuff As String = Nothing
         ' tabNumber must be 0..TabMax. The Find lookup sits outside the Try, so an unknown pad
         ' name throws here.
         Dim txtB As TextBox = Me.Controls.Find("txtCalPad_" & CStr(tabNumber), True)(0)
@@ -416,8 +417,9 @@ Friend Class formCalPAD
                 wkBuff = LineInput(fnum)
                 ' Lines are joined with vbCrLf and no break is added after the last one. This
                 ' drops the trailing break that PrintLine adds when saving, so save and load keep
-                ' the text unchanged.
-                If fileAllBuff = "" Then
+                ' the text unchanged. fileAllBuff is Nothing until the first line is read, so a blank
+                ' first line is kept.
+                If fileAllBuff Is Nothing Then
                     fileAllBuff = wkBuff
                 Else
                     fileAllBuff = fileAllBuff & vbCrLf & wkBuff
@@ -503,9 +505,9 @@ Friend Class formCalPAD
                         Case "FontSize"
                             For i = 0 To 4
                                 txtB = Me.Controls.Find("txtCalPad_" & CStr(i), True)(0)
-                                ' Single.Parse uses the current culture, the same culture used
-                                ' when the sizes were written by concatenation.
-                                FS = Single.Parse(wkAry(i + 1))
+                                ' Sizes are written and read with the invariant culture, so a
+                                ' decimal comma does not split them into extra fields.
+                                FS = Single.Parse(wkAry(i + 1), Globalization.CultureInfo.InvariantCulture)
                                 txtB.Font = New Font(txtB.Font.FontFamily.Name, FS)
                             Next
                         Case "CurrentTAB"
@@ -783,7 +785,7 @@ Friend Class formCalPAD
             txtB.SelectionStart = spos
             txtB.SelectionLength = 0
             ' A selection that already ends with a line break gets no second one.
-            If txtB.Text.Substring(spos - 2, 2) = vbCrLf Then
+            If Strings.Right(Strings.Left(txtB.Text, spos), 2) = vbCrLf Then
                 txtB.SelectedText = strFunc0.g_printStr
             Else
                 txtB.SelectedText = vbCrLf & strFunc0.g_printStr

@@ -38,7 +38,7 @@ Public Class formFind
         strFind = cmbFindString.Text
         Call cmbItemCheck()
         findStartPos = tgtTextBox.SelectionStart - 1
-        If findStartPos <= 0 Then
+        If findStartPos < 0 Then
             MsgBox("テキストの先頭に到達しました")
             Exit Sub
         End If

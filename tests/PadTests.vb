@@ -144,6 +144,9 @@ Module PadTests
         pad.Select(pad.TextLength, 0)
         KeyDown(pad, Keys.Control Or Keys.E)
         Eq("graph(1,2,3,4", pad.Text, "Ctrl+E")
+        Clipboard.SetDataObject(New DataObject(DataFormats.CommaSeparatedValue, New MemoryStream(Encoding.GetEncoding("sjis").GetBytes("," & vbCrLf))))
+        KeyDown(pad, Keys.Control Or Keys.E)
+        Eq("graph(1,2,3,4", pad.Text, "Ctrl+E of empty cells pastes nothing")
     End Sub
 
     ''' <summary>Job 9: File > SAVE and LOAD keep the pad's text; a file dropped on a pad loads it.</summary>
