@@ -38,9 +38,12 @@ Public Class formGraph
             ' Saving to a stream and reloading gives the clipboard an image of the chart alone,
             ' without the toolbar or text pane.
             Me.ChartGraph.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
-            Dim bmp As New Bitmap(ms)
-            ' SetImage rather than SetDataObject(bmp): Mono's clipboard stores nothing for a bare Bitmap.
-            Clipboard.SetImage(bmp)
+            ' A Bitmap read from a stream needs that stream all its life, so the clipboard gets a
+            ' copy that does not.
+            Using streamImage As New Bitmap(ms)
+                ' SetImage rather than SetDataObject(bmp): Mono's clipboard stores nothing for a bare Bitmap.
+                Clipboard.SetImage(New Bitmap(streamImage))
+            End Using
         End Using
     End Sub
 
@@ -48,7 +51,9 @@ Public Class formGraph
 
 
         ' The snapshot is taken before the print dialog opens, so the dialog is not in it;
-        ' CopyFromScreen copies whatever is on screen over the window's area.
+        ' CopyFromScreen copies whatever is on screen over the window's area. The last print's
+        ' snapshot is released first.
+        If myImage IsNot Nothing Then myImage.Dispose()
         myImage = New Bitmap(Me.Width, Me.Height)
         Dim g As Graphics = Graphics.FromImage(myImage)
         g.CopyFromScreen(Me.Left, Me.Top, 0, 0, Me.Size)

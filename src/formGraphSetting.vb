@@ -16,10 +16,11 @@ Public Class formGraphSetting
     End Sub
 
     ''' <summary>
-    ''' Fills the boxes on Shown, so chartGraph must be set by then. The Y2 axis has range boxes
-    ''' only, with no grid boxes.
+    ''' Fills the boxes each time the form is shown (Shown comes only the first time), so
+    ''' chartGraph must be set by then. The Y2 axis has range boxes only, with no grid boxes.
     ''' </summary>
-    Private Sub Form1_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub Form1_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+        If Not Me.Visible Then Exit Sub
         Me.txtXmin.Text = chartGraph.ChartAreas(0).AxisX.Minimum.ToString
         Me.txtXmax.Text = chartGraph.ChartAreas(0).AxisX.Maximum.ToString
         Me.txtYmin.Text = chartGraph.ChartAreas(0).AxisY.Minimum.ToString
@@ -100,17 +101,17 @@ Public Class formGraphSetting
             End If
         End If
 
-        ' The grid is accepted only when it is strictly less than max − min, measured on the
-        ' boxes. With min 0 and max 10, a grid of 10 is rejected and a grid of 5 is accepted. If
-        ' either range box is not numeric, the grid is reset to automatic even when a grid value
-        ' is given.
-        If IsNumeric(Me.txtXgrid.Text) AndAlso IsNumeric(Me.txtXmin.Text) AndAlso IsNumeric(Me.txtXmax.Text) AndAlso CDbl(Me.txtXgrid.Text) < CDbl(txtXmax.Text) - CDbl(txtXmin.Text) Then
+        ' The grid is accepted only when it is not negative and strictly less than max − min,
+        ' measured on the boxes. With min 0 and max 10, a grid of 10 or -1 is rejected and a grid
+        ' of 5 is accepted. If either range box is not numeric, the grid is reset to automatic even
+        ' when a grid value is given.
+        If IsNumeric(Me.txtXgrid.Text) AndAlso IsNumeric(Me.txtXmin.Text) AndAlso IsNumeric(Me.txtXmax.Text) AndAlso CDbl(Me.txtXgrid.Text) >= 0 AndAlso CDbl(Me.txtXgrid.Text) < CDbl(txtXmax.Text) - CDbl(txtXmin.Text) Then
             chartGraph.ChartAreas(0).AxisX.Interval = CDbl(Me.txtXgrid.Text)
             chartGraph.ChartAreas(0).AxisX.MajorGrid.Interval = CDbl(Me.txtXgrid.Text)
             chartGraph.ChartAreas(0).AxisX.MajorTickMark.Interval = CDbl(Me.txtXgrid.Text)
-            ' The minor grid may equal the major grid but not exceed it. Otherwise it goes back to
-            ' automatic.
-            If IsNumeric(Me.txtXgridSub.Text) AndAlso CDbl(Me.txtXgridSub.Text) <= CDbl(txtXgrid.Text) Then
+            ' The minor grid may equal the major grid but not exceed it, nor be negative. Otherwise
+            ' it goes back to automatic.
+            If IsNumeric(Me.txtXgridSub.Text) AndAlso CDbl(Me.txtXgridSub.Text) >= 0 AndAlso CDbl(Me.txtXgridSub.Text) <= CDbl(txtXgrid.Text) Then
                 chartGraph.ChartAreas(0).AxisX.MinorGrid.Interval = CDbl(Me.txtXgridSub.Text)
             Else
                 chartGraph.ChartAreas(0).AxisX.MinorGrid.Interval = Double.NaN
@@ -134,11 +135,11 @@ Public Class formGraphSetting
             End If
         End If
 
-        If IsNumeric(Me.txtYgrid.Text) AndAlso IsNumeric(Me.txtYmin.Text) AndAlso IsNumeric(Me.txtYmax.Text) AndAlso CDbl(Me.txtYgrid.Text) < CDbl(txtYmax.Text) - CDbl(txtYmin.Text) Then
+        If IsNumeric(Me.txtYgrid.Text) AndAlso IsNumeric(Me.txtYmin.Text) AndAlso IsNumeric(Me.txtYmax.Text) AndAlso CDbl(Me.txtYgrid.Text) >= 0 AndAlso CDbl(Me.txtYgrid.Text) < CDbl(txtYmax.Text) - CDbl(txtYmin.Text) Then
             chartGraph.ChartAreas(0).AxisY.Interval = CDbl(Me.txtYgrid.Text)
             chartGraph.ChartAreas(0).AxisY.MajorGrid.Interval = CDbl(Me.txtYgrid.Text)
             chartGraph.ChartAreas(0).AxisY.MajorTickMark.Interval = CDbl(Me.txtYgrid.Text)
-            If IsNumeric(Me.txtYgridSub.Text) AndAlso CDbl(Me.txtYgridSub.Text) <= CDbl(txtYgrid.Text) Then
+            If IsNumeric(Me.txtYgridSub.Text) AndAlso CDbl(Me.txtYgridSub.Text) >= 0 AndAlso CDbl(Me.txtYgridSub.Text) <= CDbl(txtYgrid.Text) Then
                 chartGraph.ChartAreas(0).AxisY.MinorGrid.Interval = CDbl(Me.txtYgridSub.Text)
             Else
                 chartGraph.ChartAreas(0).AxisY.MinorGrid.Interval = Double.NaN

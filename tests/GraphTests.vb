@@ -44,6 +44,12 @@ Module GraphTests
         Dim s = f.formGraphSetting1
         Check(s.Visible, "GraphSetting opens")
         Eq("1 3 1 9", String.Join(" ", s.txtXmin.Text, s.txtXmax.Text, s.txtYmin.Text, s.txtYmax.Text), "boxes hold the drawn ranges")
+        s.cmdCancel.PerformClick()
+        EnterLine(f.txtCalPad_0, "graph(0,0, 10,100)")
+        GraphOf(f).Refresh()
+        Application.DoEvents()
+        GraphOf(f).tool_Setting.PerformClick()
+        Eq("0 10 0 100", String.Join(" ", s.txtXmin.Text, s.txtXmax.Text, s.txtYmin.Text, s.txtYmax.Text), "opened again: the new graph's ranges")
         s.txtXmin.Text = "0"
         s.txtXmax.Text = "4"
         s.txtXgrid.Text = "1"
@@ -82,6 +88,16 @@ Module GraphTests
         s.cmdOK.PerformClick()
         Eq("X軸の最大値とグリッドの設定が不正です", lastMessage, "grid >= range")
         Check(Double.IsNaN(AxisX(f).MajorGrid.Interval) AndAlso AxisX(f).Maximum = 4, "a bad grid goes back to automatic")
+        s.txtXgrid.Text = "-1"
+        lastMessage = Nothing
+        Answer("OK")
+        s.cmdOK.PerformClick()
+        Eq("X軸の最大値とグリッドの設定が不正です", lastMessage, "a negative grid")
+        s.txtXgrid.Text = "1"
+        s.txtXgridSub.Text = "-0.5"
+        s.cmdOK.PerformClick()
+        Check(Double.IsNaN(AxisX(f).MinorGrid.Interval) AndAlso AxisX(f).MajorGrid.Interval = 1, "a negative subgrid goes back to automatic")
+        s.Show()
         s.txtYgridSub.Text = "3"
         s.txtXgrid.Text = ""
         s.cmdOK.PerformClick()

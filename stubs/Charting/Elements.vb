@@ -88,12 +88,14 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Inherits ChartElement
         Private mInterval As Double = Double.NaN
 
-        ''' <summary>Spacing of the lines; NaN (automatic) or 0 draws none.</summary>
+        ''' <summary>Spacing of the lines; NaN (automatic) or 0 draws none. As in the framework's
+        ''' control, a negative spacing is refused.</summary>
         Public Property Interval As Double
             Get
                 Return mInterval
             End Get
             Set(ByVal value As Double)
+                If value < 0 Then Throw New ArgumentException("Interval must not be negative.", NameOf(value))
                 Change(mInterval, value)
             End Set
         End Property
