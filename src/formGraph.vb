@@ -41,7 +41,7 @@ Public Class formGraph
             ' A Bitmap read from a stream needs that stream all its life, so the clipboard gets a
             ' copy that does not.
             Using streamImage As New Bitmap(ms)
-                ' SetImage rather than SetDataObject(bmp): Mono's clipboard stores nothing for a bare Bitmap.
+                ' SetImage rather than SetDataObject: Mono's clipboard stores nothing for a bare Bitmap.
                 Clipboard.SetImage(New Bitmap(streamImage))
             End Using
         End Using
