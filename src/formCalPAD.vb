@@ -15,7 +15,7 @@ Friend Class formCalPAD
 
     Private TabNum As Int16 = 0
     ''' <summary>
-    ''' Five pads, txtCalPad_0 to txtCalPad_4. Loops that use 0 To 4 must agree with this value.
+    ''' Five pads, txtCalPad_0 to txtCalPad_4; loops over the pads run 0 To TabMax.
     ''' </summary>
     Const TabMax As Int16 = 4
     Private helpFilePath As String
@@ -31,7 +31,6 @@ Friend Class formCalPAD
 
     Private Sub formCalPAD_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Tab_no As Int16
-        Dim fname As String = ""
         ' パスワードの設定
         passWord2.KeyString = "sCalPAD"
         '
@@ -50,8 +49,8 @@ Friend Class formCalPAD
 
         formGraph0.formGraphSetting0 = formGraphSetting1
 
-        helpFilePath = My.Application.Info.DirectoryPath.ToString & "\sCalPAD.chm"
-        HelpProvider1.HelpNamespace = My.Application.Info.DirectoryPath.ToString & "\sCalPAD.chm"
+        helpFilePath = My.Application.Info.DirectoryPath & "\sCalPAD.chm"
+        HelpProvider1.HelpNamespace = My.Application.Info.DirectoryPath & "\sCalPAD.chm"
 
         ' version information
         Me.Text = Me.Text + " Ver " + CStr(My.Application.Info.Version.Major) + "." + CStr(My.Application.Info.Version.Minor) + "." + CStr(My.Application.Info.Version.Revision)
@@ -59,7 +58,7 @@ Friend Class formCalPAD
         ' Settings and pad contents are read and written only when the assembly name is SCALPAD,
         ' in any case. Under any other name nothing persists.
         If StrConv(My.Application.Info.AssemblyName, VbStrConv.Uppercase) = "SCALPAD" Then
-            iniFile_load(My.Application.Info.DirectoryPath.ToString & "\sCalPAD.ini")
+            iniFile_load(My.Application.Info.DirectoryPath & "\sCalPAD.ini")
             '
             For Tab_no = 0 To TabMax
                 ' Missing last-data files are normal on first run, so load errors are not shown
@@ -76,7 +75,6 @@ Friend Class formCalPAD
     End Sub
 
     Private Sub formCalPAD_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        Dim Cancel As Boolean = eventArgs.Cancel
         Dim Tab_no As Int16
         Dim fnum As Int16
         Dim i As Short
@@ -93,13 +91,13 @@ Friend Class formCalPAD
             ' iniファイル処理
             Try
                 fnum = FreeFile()
-                FileOpen(fnum, My.Application.Info.DirectoryPath.ToString() & "\sCalPAD.ini", OpenMode.Output)
+                FileOpen(fnum, My.Application.Info.DirectoryPath & "\sCalPAD.ini", OpenMode.Output)
                 ' 空行をいれないとiniファイルのロード処理に失敗する(上辺データの処理が空行になる為）
                 PrintLine(fnum)
                 ' Booleans are written as True or False, which CBool reads back in iniFile_load.
                 PrintLine(fnum, "TOP = " & topMostMode)
                 PrintLine(fnum, "CURR = " & strFunc0.PblnCurr)
-                For i = 0 To 4
+                For i = 0 To TabMax
                     ' The search is recursive because the pads are nested inside tab pages within
                     ' SplitContainer1.
                     txtB = Me.Controls.Find("txtCalPad_" & CStr(i), True)(0)
@@ -108,7 +106,7 @@ Friend Class formCalPAD
                     txtBChr = txtBChr & txtB.Font.SizeInPoints.ToString(Globalization.CultureInfo.InvariantCulture) & " , "
                 Next
                 PrintLine(fnum, "FontSize = " & txtBChr)
-                PrintLine(fnum, "CurrentTAB = " & CShort(TabNum))
+                PrintLine(fnum, "CurrentTAB = " & TabNum)
                 ' Written as "WindowSize = 706,410", where iniFile_load reads field 1 as width and
                 ' field 2 as height.
                 PrintLine(fnum, "WindowSize = " & Me.Width & "," & Me.Height)
@@ -215,7 +213,7 @@ Friend Class formCalPAD
                     txtB.SelectedText = str1
                 End If
             End If
-        ElseIf e.Control And (e.KeyCode = Keys.B Or e.KeyCode = Keys.B) Then
+        ElseIf e.Control And e.KeyCode = Keys.B Then
             Dim fn As String
             Dim spos As Int32
             If txtB.SelectionLength = 0 Then
@@ -503,7 +501,7 @@ Friend Class formCalPAD
                                 currModeSet(False)
                             End If
                         Case "FontSize"
-                            For i = 0 To 4
+                            For i = 0 To TabMax
                                 txtB = Me.Controls.Find("txtCalPad_" & CStr(i), True)(0)
                                 ' Sizes are written and read with the invariant culture, so a
                                 ' decimal comma does not split them into extra fields.
@@ -570,10 +568,10 @@ Friend Class formCalPAD
             varDispModeSet(False)
         End If
     End Sub
-    Private Sub varDispModeSet(ByVal verDispMode As Boolean)
+    Private Sub varDispModeSet(ByVal varDispMode As Boolean)
         ' Hiding the variable list collapses Panel2, and the menu check follows the same flag.
-        SplitContainer1.Panel2Collapsed = Not verDispMode
-        Tool_Disp.Checked = verDispMode
+        SplitContainer1.Panel2Collapsed = Not varDispMode
+        Tool_Disp.Checked = varDispMode
     End Sub
 
     Private Sub tool_Clear_Click(sender As Object, e As EventArgs) Handles tool_Clear.Click
@@ -591,10 +589,10 @@ Friend Class formCalPAD
         ' Performing the "Open" dialog box 
         OpenFileDialog1.Filter = "(*.txt)|*.txt|(*.*)|*.*"
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            Dim ddd As String = OpenFileDialog1.FileName()
+            Dim fileName As String = OpenFileDialog1.FileName()
 
-            If ddd <> "" Then
-                fileLoadSub(ddd, TabNum, True)
+            If fileName <> "" Then
+                fileLoadSub(fileName, TabNum, True)
             End If
         End If
 
@@ -604,10 +602,10 @@ Friend Class formCalPAD
         ' Performing the "Save" dialog box 
         SaveFileDialog1.Filter = "(*.txt)|*.txt|(*.*)|*.*"
         If SaveFileDialog1.ShowDialog() = DialogResult.OK Then
-            Dim ddd As String = SaveFileDialog1.FileName()
+            Dim fileName As String = SaveFileDialog1.FileName()
 
-            If ddd <> "" Then
-                fileSaveSub(ddd, TabNum)
+            If fileName <> "" Then
+                fileSaveSub(fileName, TabNum)
             End If
         End If
 
@@ -704,7 +702,7 @@ Friend Class formCalPAD
 
     End Sub
 
-    Private Sub tool_Grapgh_Click(sender As Object, e As EventArgs)
+    Private Sub tool_Graph_Click(sender As Object, e As EventArgs)
         formGraph0.Show()
     End Sub
 
@@ -757,15 +755,9 @@ Friend Class formCalPAD
     ''' selection; the answer is not shown.
     ''' </summary>
     Private Sub ToolBlock_Click(sender As Object, e As EventArgs) Handles tool_Block.Click
-        Dim Cancel As Int16
-        Dim startLine As Integer
         Dim txtB As TextBox = Me.Controls.Find("txtCalPad_" & CStr(TabNum), True)(0)
         Dim fn As String
         Dim spos As Int32
-        Dim s_top As Integer
-        Dim s_end As Integer
-        Dim re As Double
-        Dim im As Double
 
         If txtB.SelectionLength = 0 Then
             Exit Sub
