@@ -72,7 +72,7 @@ Public Class formGraph
         e.Graphics.DrawImage(myImage, 100, 100)
     End Sub
 
-    Public Sub tool_Xaxis_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tool_Setting.Click
+    Public Sub tool_Setting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tool_Setting.Click
         formGraphSetting0.Show()
     End Sub
 
@@ -92,7 +92,6 @@ Public Class formGraph
     Private Sub tool_dataToCsv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tool_dataToCsv.Click
 
         Dim myFilePath As String '保存先ファイル名
-        Dim maxSeries As Integer = Me.ChartGraph.Series.Count
 
         SaveFileDialog1.Filter = "(*.csv)|*.csv|(*.*)|*.*"
         SaveFileDialog1.FileName = ""
@@ -113,7 +112,6 @@ Public Class formGraph
         Dim i As Integer
         Dim tmpStr As String
         Dim DFN As Short
-        Dim maxSeries As Integer = Me.ChartGraph.Series.Count
 
         graphDataToCsv = True
 

@@ -11,7 +11,7 @@ Public Class formGraphSetting
     Public chartGraph As DataVisualization.Charting.Chart
 
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub formGraphSetting_Load(sender As Object, e As EventArgs) Handles Me.Load
 
     End Sub
 
@@ -19,7 +19,7 @@ Public Class formGraphSetting
     ''' Fills the boxes each time the form is shown (Shown comes only the first time), so
     ''' chartGraph must be set by then. The Y2 axis has range boxes only, with no grid boxes.
     ''' </summary>
-    Private Sub Form1_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
+    Private Sub formGraphSetting_VisibleChanged(sender As Object, e As EventArgs) Handles Me.VisibleChanged
         If Not Me.Visible Then Exit Sub
         Me.txtXmin.Text = chartGraph.ChartAreas(0).AxisX.Minimum.ToString
         Me.txtXmax.Text = chartGraph.ChartAreas(0).AxisX.Maximum.ToString
