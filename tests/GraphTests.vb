@@ -1,6 +1,6 @@
 Imports System.Windows.Forms.DataVisualization.Charting
 
-''' <summary>The graph window's jobs (job 17), through formGraph and formGraphSetting as formCalPAD
+''' <summary>The graph window's jobs, through formGraph and formGraphSetting as formCalPAD
 ''' joins them, with the data put in by the engine's graph() from a pad.</summary>
 Module GraphTests
 

@@ -1,9 +1,9 @@
 Imports System.Text
 
-''' <summary>The pad's jobs (../shared/JOBS.md numbers them), through formCalPAD as the program joins it.</summary>
+''' <summary>The pad's jobs, through formCalPAD as the program joins it.</summary>
 Module PadTests
 
-    ''' <summary>Job 2: Enter writes "⇒ result" (real, complex, string); Enter again replaces it;
+    ''' <summary>Enter writes "⇒ result" (real, complex, string); Enter again replaces it;
     ''' an error leaves no result.</summary>
     Public Sub EnterWritesResult()
         Dim pad = OpenCalPad().txtCalPad_0
@@ -22,7 +22,7 @@ Module PadTests
         Eq("1/0" & vbCrLf, pad.Text, "an error removes the old result and writes none")
     End Sub
 
-    ''' <summary>Issue 5: an Enter that evaluates nothing, and Ctrl+Enter, break the line with CRLF
+    ''' <summary>An Enter that evaluates nothing, and Ctrl+Enter, break the line with CRLF
     ''' and are handled, so Mono's TextBox adds no LF of its own.</summary>
     Public Sub EnterBreaksLineWithCrLf()
         Dim f = OpenCalPad()
@@ -36,7 +36,7 @@ Module PadTests
         Eq("5+5" & vbCrLf, pad.Text, "Ctrl+Enter: a line break and no result")
     End Sub
 
-    ''' <summary>Job 3: Backspace right after a result removes the whole "⇒ result".</summary>
+    ''' <summary>Backspace right after a result removes the whole "⇒ result".</summary>
     Public Sub BackspaceRemovesResult()
         Dim pad = OpenCalPad().txtCalPad_0
         pad.Text = "1+2⇒ 3" & vbCrLf & "4*5⇒ 20"
@@ -46,7 +46,7 @@ Module PadTests
         Check(Not Press(pad, ChrW(8)).Handled, "no result before the caret: an ordinary Backspace")
     End Sub
 
-    ''' <summary>Job 4: Insert pastes the last answer in a form that can be typed back.</summary>
+    ''' <summary>Insert pastes the last answer in a form that can be typed back.</summary>
     Public Sub InsertPastesAnswer()
         Dim pad = OpenCalPad().txtCalPad_0
         EnterLine(pad, "(1+j*2)*(3-j)")
@@ -63,7 +63,7 @@ Module PadTests
         Check(pad.Text.EndsWith(vbCrLf & """abc"""), "string answer quoted " & pad.Text)
     End Sub
 
-    ''' <summary>Job 5: assignments fill the Variables grid; Show toggles it; Clear empties it after OK only.</summary>
+    ''' <summary>Assignments fill the Variables grid; Show toggles it; Clear empties it after OK only.</summary>
     Public Sub VariablesGrid()
         Dim f = OpenCalPad()
         EnterLine(f.txtCalPad_0, "a = 3")
@@ -84,7 +84,7 @@ Module PadTests
         Check(EnterLine(f.txtCalPad_0, "a*2").EndsWith(vbCrLf & "a*2" & vbCrLf), "a cleared variable is unknown")
     End Sub
 
-    ''' <summary>Job 6: Block_RUN and Ctrl+B run the selected lines and insert the printed output
+    ''' <summary>Block_RUN and Ctrl+B run the selected lines and insert the printed output
     ''' after the selection.</summary>
     Public Sub BlockRunInsertsPrintedOutput()
         Dim f = OpenCalPad()
@@ -99,7 +99,7 @@ Module PadTests
         Eq("print(""a""); print(1+1)" & vbCrLf & "a" & vbCrLf & "2" & vbCrLf, pad.Text, "Ctrl+B")
     End Sub
 
-    ''' <summary>Job 7: Ctrl+F: Find next and previous, case-insensitive, with history and the
+    ''' <summary>Ctrl+F: Find next and previous, case-insensitive, with history and the
     ''' end and start messages.</summary>
     Public Sub FindNextAndPrevious()
         Dim f = OpenCalPad()
@@ -132,7 +132,7 @@ Module PadTests
         Eq("zz,Abc", String.Join(",", find.cmbFindString.Items.Cast(Of Object)), "history, one entry per text in any case")
     End Sub
 
-    ''' <summary>Job 8: Ctrl+A selects the pad; Ctrl+E pastes clipboard CSV as one line.</summary>
+    ''' <summary>Ctrl+A selects the pad; Ctrl+E pastes clipboard CSV as one line.</summary>
     Public Sub SelectAllAndPasteCsv()
         Dim pad = OpenCalPad().txtCalPad_0
         pad.Text = "1+2" & vbCrLf & "3"
@@ -149,7 +149,7 @@ Module PadTests
         Eq("graph(1,2,3,4", pad.Text, "Ctrl+E of empty cells pastes nothing")
     End Sub
 
-    ''' <summary>Job 9: File > SAVE and LOAD keep the pad's text; a file dropped on a pad loads it.</summary>
+    ''' <summary>File > SAVE and LOAD keep the pad's text; a file dropped on a pad loads it.</summary>
     Public Sub SaveLoadAndDrop()
         Dim f = OpenCalPad()
         Dim pad = f.txtCalPad_0
@@ -170,7 +170,7 @@ Module PadTests
         IO.File.Delete(file)
     End Sub
 
-    ''' <summary>Job 10: PadClear empties the current pad after OK, not after Cancel.</summary>
+    ''' <summary>PadClear empties the current pad after OK, not after Cancel.</summary>
     Public Sub PadClearAsks()
         Dim f = OpenCalPad()
         f.Tab1.SelectedIndex = 1
@@ -183,7 +183,7 @@ Module PadTests
         Eq("", f.txtCalPad_1.Text, "OK clears it")
     End Sub
 
-    ''' <summary>Job 11: CURR toggles currency display, the button red and bold while on.</summary>
+    ''' <summary>CURR toggles currency display, the button red and bold while on.</summary>
     Public Sub CurrencyMode()
         Dim f = OpenCalPad()
         f.tool_Curr.PerformClick()
@@ -194,7 +194,7 @@ Module PadTests
         Check(EnterLine(f.txtCalPad_0, "1000.5").EndsWith("1000.5⇒ 1000.5" & vbCrLf), "plain format")
     End Sub
 
-    ''' <summary>Job 12: TOP toggles always-on-top, the button red and bold while on.</summary>
+    ''' <summary>TOP toggles always-on-top, the button red and bold while on.</summary>
     Public Sub TopMostMode()
         Dim f = OpenCalPad()
         f.tool_TopMost.PerformClick()
@@ -203,7 +203,7 @@ Module PadTests
         Check(Not f.TopMost AndAlso f.tool_TopMost.ForeColor = Color.Black AndAlso Not f.tool_TopMost.Font.Bold, "off")
     End Sub
 
-    ''' <summary>Job 15: Help > Break stops a running Block_RUN, and the next run is not stopped.</summary>
+    ''' <summary>Help > Break stops a running Block_RUN, and the next run is not stopped.</summary>
     Public Sub BreakStopsBlockRun()
         Dim f = OpenCalPad()
         Dim pad = f.txtCalPad_0
@@ -224,7 +224,7 @@ Module PadTests
         Eq("print(7)" & vbCrLf & "7" & vbCrLf, pad.Text, "next run")
     End Sub
 
-    ''' <summary>Job 16: Ctrl+wheel zooms the current pad (6..30 pt) and the Variables grid with its
+    ''' <summary>Ctrl+wheel zooms the current pad (6..30 pt) and the Variables grid with its
     ''' rows; minimizing the main window hides the graph window.</summary>
     Public Sub ZoomAndMinimize()
         Dim f = OpenCalPad()

@@ -1,12 +1,12 @@
 ''' <summary>
-''' Job 1 runs sCalPAD.exe as its own program: in an application domain of its own, where it is
-''' the entry assembly, started by My.MyApplication. Jobs 13 and 14: Help > Version and HELP.
+''' Start and persistence, Help > Version and HELP. sCalPAD.exe runs as its own program: in an
+''' application domain of its own, where it is the entry assembly, started by My.MyApplication.
 ''' </summary>
 Module StartTests
 
     Private ReadOnly exeDir As String = Path.GetDirectoryName(GetType(formCalPAD).Assembly.Location)
 
-    ''' <summary>Job 1: the window opens titled "sCalPAD Ver x.y.z" with five pads and the engine
+    ''' <summary>The window opens titled "sCalPAD Ver x.y.z" with five pads and the engine
     ''' and graph window wired; closing writes sCalPAD.ini and the pads; the next start restores them.</summary>
     Public Sub StartAndPersistence()
         For Each stale In Directory.GetFiles(exeDir, "sCalPa?_LastData*.txt").Append(Path.Combine(exeDir, "sCalPAD.ini"))
@@ -73,7 +73,7 @@ Module StartTests
         f.Close()
     End Sub
 
-    ''' <summary>Job 13: Help > Version opens the About dialog with the program's name and version.</summary>
+    ''' <summary>Help > Version opens the About dialog with the program's name and version.</summary>
     Public Sub VersionOpensAbout()
         Eq("", RunProgram(NameOf(AboutFromVersion)), "About dialog")
     End Sub
@@ -87,7 +87,7 @@ Module StartTests
         Eq("Version " & GetType(formCalPAD).Assembly.GetName().Version.ToString, about.LabelVersion.Text, "version")
     End Sub
 
-    ''' <summary>Job 14: Help > HELP points at sCalPAD.chm, which the build puts beside the exe.</summary>
+    ''' <summary>Help > HELP points at sCalPAD.chm, which the build puts beside the exe.</summary>
     Public Sub HelpFileBesideExe()
         Dim f = OpenCalPad()
         Dim chm = Path.Combine(exeDir, "sCalPAD.chm")
